@@ -44,7 +44,7 @@ Module 计算函数
     '圆形风道
     Public Sub yuanxingguandao(ByVal k As Integer)
         On Error Resume Next
-        Dim a, b, c As Integer
+        Dim a, c As Integer, b As Double
         If k = 1 Then
             a = Form1.TextBox6.Text
             b = Form1.TextBox5.Text
@@ -69,7 +69,7 @@ Module 计算函数
     '矩形风道
     Public Sub juxingguandao(ByVal k As Integer)
         On Error Resume Next
-        Dim a, b, c, d As Integer
+        Dim a, c, d As Integer, b As Double
         If k = 1 Then
             a = Form1.TextBox10.Text
             b = Form1.TextBox9.Text
@@ -104,7 +104,7 @@ Module 计算函数
     '多机多管计算
     Public Sub duojiguandao()
         On Error Resume Next
-        Dim a, b, c As Integer
+        Dim a, b As Integer, c As Double
         b = 0
         If Form1.CheckBox1.Checked = True Then
             b = b + Form1.ComboBox1.Text
@@ -140,7 +140,7 @@ Module 计算函数
 
     End Sub
     '网页2管道计算重量
-    Public Sub duojiguandaojisuan(ByVal a As Integer, ByVal b As Integer, ByVal c As Integer, ByVal d As Integer)
+    Public Sub duojiguandaojisuan(ByVal a As Integer, ByVal b As Double, ByVal c As Integer, ByVal d As Integer)
         Dim g As Double
         ' Sets the row's weight, then re-sums column 6 over every row.
         Form1.DataGridView1.Rows(d).Cells(6).Value = Format(a * 3.14 * b * c * 7.85 / 1000000, "0.00")

@@ -22,18 +22,18 @@ Public Class 计算测试
 
     <Fact> Sub 圆形风道()
         Dim f = F1()
-        f.TextBox6.Text = "3600" : f.TextBox5.Text = "10"
-        Assert.Equal("357", Calc(f.TextBox4))
-        Assert.Equal("10", Calc(f.TextBox5))
-        f.TextBox6.Text = "" : Assert.Equal("3606", Calc(f.TextBox6))
+        f.TextBox6.Text = "3600" : f.TextBox5.Text = "2.5"
+        Assert.Equal("713", Calc(f.TextBox4))
+        Assert.Equal(2.5, Val(Calc(f.TextBox5)), 2)
+        f.TextBox6.Text = "" : Assert.Equal("3600", Calc(f.TextBox6))
     End Sub
 
     <Fact> Sub 矩形风道()
         Dim f = F1()
-        f.TextBox10.Text = "3600" : f.TextBox9.Text = "5" : f.TextBox7.Text = "500"
-        Assert.Equal("400", Calc(f.TextBox8))
+        f.TextBox10.Text = "3600" : f.TextBox9.Text = "2.5" : f.TextBox7.Text = "500"
+        Assert.Equal("800", Calc(f.TextBox8))
         f.TextBox7.Text = "" : Assert.Equal("500", Calc(f.TextBox7))
-        f.TextBox9.Text = "" : Assert.Equal("5", Calc(f.TextBox9))
+        f.TextBox9.Text = "" : Assert.Equal("2.5", Calc(f.TextBox9))
         f.TextBox10.Text = "" : Assert.Equal("3600", Calc(f.TextBox10))
     End Sub
 
@@ -42,19 +42,19 @@ Public Class 计算测试
         f.CheckBox1.Checked = True : f.ComboBox1.Text = "1000"
         f.CheckBox2.Checked = False : f.ComboBox2.Text = "5000"
         f.CheckBox10.Checked = True : f.ComboBox9.Text = "2600"
-        f.TextBox12.Text = "10" : Calc(f.TextBox12)
-        Assert.Equal("3600", f.TextBox21.Text) : Assert.Equal("357", f.TextBox11.Text)
+        f.TextBox12.Text = "2.5" : Calc(f.TextBox12)
+        Assert.Equal("3600", f.TextBox21.Text) : Assert.Equal("713", f.TextBox11.Text)
     End Sub
 
     <Fact> Sub 管道重量表()
         Dim g = F1().DataGridView1
         g.Rows.Add() : g.Rows.Add() : g.Rows.Add()
         g.Rows(2).Cells(0).Value = "400"
-        Dim r = {"500", "1", "1000", "300", "1", "2000"}
+        Dim r = {"500", "1", "1000", "300", "0.5", "2000"}
         For i = 0 To 5 : g.Rows(i \ 3).Cells(i Mod 3).Value = r(i) : Next
         Assert.Equal("12.32", g.Rows(0).Cells(6).Value)
-        Assert.Equal("14.79", g.Rows(1).Cells(6).Value)
-        Assert.Equal("合计总重：27.11 kg", F1().Label40.Text)
+        Assert.Equal("7.39", g.Rows(1).Cells(6).Value)
+        Assert.Equal("合计总重：19.71 kg", F1().Label40.Text)
     End Sub
 
     <Fact> Sub 单根风管重量()
