@@ -16,7 +16,7 @@ Public Class Form1
     '重量按钮：打开Form2
     Sub Weight(p As Control, x%, y%, k%)
         AddHandler Add(p, New Button, x, y, 80, "重量").Click, Sub()
-                                                               ak = k : Form2.Show()
+                                                               guandaoleixing = k : Form2.Show()
                                                            End Sub
     End Sub
     Sub New()

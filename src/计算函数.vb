@@ -1,5 +1,5 @@
 Module 计算函数
-    Public ak As Integer
+    Public guandaoleixing As Integer
     '计算单个重量
     Public Sub zhongliangjisuan(ByVal aa As Integer)
         ' Bad or empty input raises nothing; failing statements are skipped.
