@@ -1,15 +1,15 @@
 Module 计算函数
     Public guandaoleixing As Integer
     '计算单个重量
-    Public Sub zhongliangjisuan(ByVal aa As Integer)
+    Public Sub zhongliangjisuan(ByVal k As Integer)
         ' Bad or empty input raises nothing; failing statements are skipped.
         On Error Resume Next
-        If aa = 1 Then
+        If k = 1 Then
             ' Round-duct surface (π·D) times the two combo values and 7.85, the sheet-steel
             ' density, gives kg.
             Form2.TextBox1.Text = Format(Form1.TextBox4.Text * 3.14 * Form2.ComboBox1.Text * Form2.ComboBox2.Text * 7.85 / 1000000, "0.00")
         End If
-        If aa = 2 Then
+        If k = 2 Then
             ' A rectangular duct uses its perimeter, 2 × (width + height).
             Form2.TextBox1.Text = Format(((Val(Form1.TextBox7.Text) + Val(Form1.TextBox8.Text)) * 2 * Form2.ComboBox1.Text * Form2.ComboBox2.Text * 7.85 / 1000000), "0.00")
         End If
