@@ -144,11 +144,7 @@ Module 计算函数
         Dim g As Double
         ' Sets the row's weight, then re-sums column 6 over every row.
         Form1.DataGridView1.Rows(d).Cells(6).Value = Format(a * 3.14 * b * c * 7.85 / 1000000, "0.00")
-        Dim ax As Integer
-        ax = 0
-        Dim ay As Integer
-        ay = Form1.DataGridView1.RowCount - 1
-        For ss = ax To ay
+        For ss = 0 To Form1.DataGridView1.RowCount - 1
             g += Form1.DataGridView1.Rows(ss).Cells(6).Value
         Next
         Form1.Label40.Text = "合计总重：" & g & " kg"
