@@ -48,7 +48,7 @@ Public Class Form1
         Row(p, "总风量(m³/h)", TextBox21, 10, 430)
         Row(p, "主管直径(mm)", TextBox11, 10, 460)
         p = tc.TabPages(1)
-        Add(p, DataGridView1, 10, 10, 720, "").Height = 420
+        Add(p, DataGridView1, 10, 10, 720).Height = 420
         Add(p, Label40, 10, 440, 300)
         Dim h = {"直径(mm)", "厚度(mm)", "长度(mm)", "", "", "", "重量(kg)"}
         DataGridView1.ColumnCount = 7
