@@ -139,7 +139,7 @@ Module 计算函数
         Form1.TextBox11.Text = a
 
     End Sub
-    '网页2管道计算重量
+    '第2页管道计算重量
     Public Sub duojiguandaojisuan(ByVal a As Integer, ByVal b As Double, ByVal c As Integer, ByVal d As Integer)
         Dim g As Double
         ' Sets the row's weight, then re-sums column 6 over every row.
